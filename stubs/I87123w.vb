@@ -5,14 +5,14 @@
 ' frame n of TxPDO k carries the two bytes k and n modulo 256. Arguments it has no use for are left alone.
 Namespace I87123w_Net
     Public Class I87123w
-        Public Const ERR_NO_PORT As UInt16 = 1
-        Public Const ERR_BAD_BAUD As UInt16 = 2
-        Public Const ERR_MASTER_RUNNING As UInt16 = 3
-        Public Const ERR_MASTER_STOPPED As UInt16 = 4
-        Public Const ERR_NODE_ADDED As UInt16 = 5
-        Public Const ERR_NO_SLAVE As UInt16 = 6
-        Public Const ERR_NODE_NOT_ADDED As UInt16 = 7
-        Public Const ERR_NO_PDO As UInt16 = 8
+        Private Const ERR_NO_PORT As UInt16 = 1
+        Private Const ERR_BAD_BAUD As UInt16 = 2
+        Private Const ERR_MASTER_RUNNING As UInt16 = 3
+        Private Const ERR_MASTER_STOPPED As UInt16 = 4
+        Private Const ERR_NODE_ADDED As UInt16 = 5
+        Private Const ERR_NO_SLAVE As UInt16 = 6
+        Private Const ERR_NODE_NOT_ADDED As UInt16 = 7
+        Private Const ERR_NO_PDO As UInt16 = 8
 
         Private Class TxPDO
             Public Number As Byte
