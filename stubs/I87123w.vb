@@ -64,7 +64,6 @@ Namespace I87123w_Net
             If Baud > 7 Then Return ERR_BAD_BAUD
             If Masters(Slot).Running Then Return ERR_MASTER_RUNNING
             Masters(Slot).Running = True
-            Masters(Slot).Nodes.Clear()
             Return 0
         End Function
 
