@@ -34,6 +34,7 @@ Public Class Form1
 
     Private Sub Form1_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         I87123_ShutdownMaster(SLOT)
+        uart_Close(PORT)
     End Sub
 
     Private Sub Combo_Board_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo_Slot.SelectedIndexChanged

@@ -117,7 +117,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub Close_ShutsTheMasterDown_SoANewWindowCanStartIt()
+    Public Sub Close_ShutsTheMasterDownAndReleasesThePort_SoANewWindowCanStartIt()
         Assert.Null(Click(form, "Btn_Initial"))
         form.Close()
         form = New Form1()
