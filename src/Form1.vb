@@ -37,7 +37,7 @@ Public Class Form1
         uart_Close(PORT)
     End Sub
 
-    Private Sub Combo_Board_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo_Slot.SelectedIndexChanged
+    Private Sub Combo_Slot_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo_Slot.SelectedIndexChanged
         SLOT = Combo_Slot.SelectedIndex
     End Sub
     Private Sub Combo_Baud_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo_Baud.SelectedIndexChanged
