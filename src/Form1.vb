@@ -203,7 +203,7 @@ Public Class Form1
         Dim ValueList((8 * PDO_Cnt)) As Byte
         Dim DLCList((PDO_Cnt)) As Byte
         Dim COBIDList((PDO_Cnt)) As Byte
-        Dim startId As UInt16
+        Dim startIndex As UInt16
         Dim str As String
 
         'Read Multi PDO Data
@@ -213,18 +213,18 @@ Public Class Form1
         ' On an error the list is not cleared and keeps the last good readout.
         If (ret = 0) Then
             List_PDOData.Items.Clear()
-            startId = 0
+            startIndex = 0
             If (PDO_Cnt <> 0) Then
                 For j = 0 To PDO_Cnt - 1 Step 1
                     str = "TxPDO " + Id_List(j).ToString("X") + " : "
                     ' Data for the j-th PDO starts at j * 8. For example, the third PDO (j = 2)
                     ' starts at ValueList(16).
-                    startId = j * 8
+                    startIndex = j * 8
                     If (DLCList(j) <> 0) Then
                         ' DLCList(j) is at most 8, so reads stay inside this PDO's slot. A zero
                         ' length lists only the COB-ID.
                         For i = 0 To DLCList(j) - 1 Step 1
-                            str = str + ValueList(startId + i).ToString("X2") + " "
+                            str = str + ValueList(startIndex + i).ToString("X2") + " "
                         Next
                     End If
                     List_PDOData.Items.Add(str)
