@@ -200,9 +200,9 @@ Public Class Form1
         Dim i, j As UInt16
         ' Each PDO gets an 8-byte slot in ValueList. VB array bounds are inclusive, so this holds
         ' 8 * PDO_Cnt + 1 bytes.
-        Dim ValueList((8 * PDO_Cnt)) As Byte
-        Dim DLCList((PDO_Cnt)) As Byte
-        Dim COBIDList((PDO_Cnt)) As Byte
+        Dim ValueList(8 * PDO_Cnt) As Byte
+        Dim DLCList(PDO_Cnt) As Byte
+        Dim COBIDList(PDO_Cnt) As Byte
         Dim startIndex As UInt16
         Dim str As String
 
